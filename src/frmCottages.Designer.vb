@@ -50,6 +50,7 @@ Partial Class frmCottages
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Dim configurationAppSettings As System.Configuration.AppSettingsReader = New System.Configuration.AppSettingsReader
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
         Me.chkJacuzzi = New System.Windows.Forms.CheckBox
@@ -275,9 +276,7 @@ Partial Class frmCottages
         '
         'conCottages
         '
-        Me.conCottages.ConnectionString = "workstation id=devhost.example;packet size=4096;integrated security=SSPI;data source=" & _
-            "devhost.example;attachdbfilename=""C:\Program Files\Microsoft SQL Server\MSSQL\Data\Cot" & _
-            "tages.mdf"";persist security info=False;initial catalog=Cottages"
+        Me.conCottages.ConnectionString = CType(configurationAppSettings.GetValue("conCottages.ConnectionString", GetType(System.String)), String)
         '
         'daRooms
         '

@@ -37,6 +37,11 @@ Public Class frmCottages
         bmRooms = Me.BindingContext.Item(DsRooms5, "Rooms")
         AddHandler bmRooms.PositionChanged, AddressOf _
         PosChanged
+        ' The Room list shows the saved rooms in bmRooms's order (a "Rooms." DisplayMember lists
+        ' none), kept at its position both ways by PosChanged and cboRooms_SelectedIndexChanged.
+        cboRooms.DataSource = DsRooms5.Tables("Rooms")
+        cboRooms.DisplayMember = "Room"
+        AddHandler cboRooms.SelectedIndexChanged, AddressOf cboRooms_SelectedIndexChanged
         ' Called by hand once, because the initial position is not a change and raises no
         ' PositionChanged.
         PosChanged(sender, e)
@@ -85,7 +90,16 @@ Public Class frmCottages
         ' "Record 0 of 0".
         lblPosCount.Text = "Record " & CStr((bmData.Position + 1)) _
         & " of " & CStr(bmData.Count)
+        ' The row that Add has not saved yet is not in the Room list.
+        If bmData.Position < cboRooms.Items.Count Then cboRooms.SelectedIndex = bmData.Position
         bmData = Nothing
+    End Sub
+
+    Private Sub cboRooms_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As _
+    System.EventArgs)
+        ' While Add holds an unsaved row, or the list still shows a deleted one, the counts differ
+        ' and the list moves nothing.
+        If cboRooms.Items.Count = bmRooms.Count Then bmRooms.Position = cboRooms.SelectedIndex
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As _
@@ -155,6 +169,8 @@ Public Class frmCottages
                 'Cancel current edits
                 .CancelCurrentEdit()
             End With
+            ' The position can drop with the dropped row without raising PositionChanged.
+            Me.PosChanged(sender, e)
             'Change the text of the Add button to &Add
             Me.btnAdd.Text = "&Add"
 
@@ -199,6 +215,9 @@ Public Class frmCottages
 
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As _
     System.EventArgs) Handles btnEdit.Click
+        ' The current row begins its edit here, so that Cancel reverts what the fields write to it.
+        CType(Me.bmRooms.Current, DataRowView).BeginEdit()
+
         'Enable record controls just like for the btnAdd record
         UnlockControls()
 
