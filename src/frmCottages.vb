@@ -216,7 +216,7 @@ Public Class frmCottages
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As _
     System.EventArgs) Handles btnEdit.Click
         ' The current row begins its edit here, so that Cancel reverts what the fields write to it.
-        CType(Me.bmRooms.Current, DataRowView).BeginEdit()
+        If Me.bmRooms.Count Then CType(Me.bmRooms.Current, DataRowView).BeginEdit()
 
         'Enable record controls just like for the btnAdd record
         UnlockControls()
