@@ -293,8 +293,13 @@ Public Class frmCottages
             MessageBoxIcon.Question)
             If intResponse = DialogResult.Yes Then
                 'Invoke the DataAdapter to commit changes to the _
-                'database
-                daRooms.Update(DsRooms5)
+                'database; if it refuses them, say why and stay open
+                Try
+                    daRooms.Update(DsRooms5)
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message, "Save Changes")
+                    e.Cancel = True
+                End Try
             End If
         End If
     End Sub

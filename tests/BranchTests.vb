@@ -66,6 +66,21 @@ Public Class BranchTests
     End Sub
 
     <Fact>
+    Public Sub ExitAnsweredYesShowsTheRefusalAndKeepsTheWindowAndChanges()
+        Using window As New CottagesWindow
+            window.Click("btnAdd")
+            window.Type("cboRooms", "101")
+            window.Click("btnSave")
+            window.AnswerWith("Yes", "OK")
+            window.Form.Close()
+            Assert.Contains("Rooms.Room", window.Message)
+            Assert.True(window.Form.Visible)
+            Assert.Equal(6, window.Rooms().Rows.Count)
+            Assert.Equal("101=K 102=Q 103=D 201=K 202=QQ", window.DatabaseRooms())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ExitWithoutChangesAsksNothing()
         Using window As New CottagesWindow
             window.Click("btnNext")

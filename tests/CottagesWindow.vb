@@ -11,7 +11,7 @@ Public Class CottagesWindow
     Private ReadOnly standIn As Process
     Private ReadOnly databaseFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".db")
     Private WithEvents answering As New Timer With {.Interval = 50}
-    Private answer As String
+    Private answers As Queue(Of String)
 
     Public Sub New()
         Dim configuration As String = New IO.DirectoryInfo(AppContext.BaseDirectory).Parent.Name
@@ -46,16 +46,17 @@ Public Class CottagesWindow
         Find(name).Text = text
     End Sub
 
-    ''' <summary>The next message box is answered with the button of this text.</summary>
-    Public Sub AnswerWith(buttonText As String)
-        answer = buttonText
+    ''' <summary>The next message boxes are answered with the buttons of these texts, in turn.</summary>
+    Public Sub AnswerWith(ParamArray buttonTexts As String())
+        answers = New Queue(Of String)(buttonTexts)
         answering.Start()
     End Sub
 
     Private Sub answering_Tick(sender As Object, e As EventArgs) Handles answering.Tick
         For Each box As Form In Application.OpenForms
             If box IsNot Form Then
-                answering.Stop()
+                Dim answer As String = answers.Dequeue()
+                If answers.Count = 0 Then answering.Stop()
                 Message = CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or
                                                       Reflection.BindingFlags.Instance).GetValue(box))
                 box.Controls.OfType(Of Button)().First(Function(button) button.Text = answer).PerformClick()
