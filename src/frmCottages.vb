@@ -85,14 +85,12 @@ Public Class frmCottages
     End Sub
     Private Sub PosChanged(ByVal sender As Object, _
     ByVal e As System.EventArgs)
-        Dim bmData As BindingManagerBase = bmRooms
         ' Position is zero-based. Position 0 of 5 rows shows "Record 1 of 5". An empty table shows
         ' "Record 0 of 0".
-        lblPosCount.Text = "Record " & CStr((bmData.Position + 1)) _
-        & " of " & CStr(bmData.Count)
+        lblPosCount.Text = "Record " & CStr((bmRooms.Position + 1)) _
+        & " of " & CStr(bmRooms.Count)
         ' The row that Add has not saved yet is not in the Room list.
-        If bmData.Position < cboRooms.Items.Count Then cboRooms.SelectedIndex = bmData.Position
-        bmData = Nothing
+        If bmRooms.Position < cboRooms.Items.Count Then cboRooms.SelectedIndex = bmRooms.Position
     End Sub
 
     Private Sub cboRooms_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As _
@@ -104,10 +102,9 @@ Public Class frmCottages
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As _
     System.EventArgs) Handles btnDelete.Click
-        Dim bmData As BindingManagerBase = Me.bmRooms
         ' Count is used as a Boolean. Zero rows reach the message instead of RemoveAt.
-        If bmData.Count Then
-            bmData.RemoveAt(bmData.Position)
+        If Me.bmRooms.Count Then
+            Me.bmRooms.RemoveAt(Me.bmRooms.Position)
             ' The label is refreshed directly because the position index can stay the same while
             ' the count drops.
             Me.PosChanged(sender, e)
@@ -116,7 +113,6 @@ Public Class frmCottages
             MessageBox.Show("There are no more records to delete.", _
             "Empty Dataset")
         End If
-        bmData = Nothing
     End Sub
 
     ''' <summary>
