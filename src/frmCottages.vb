@@ -283,11 +283,11 @@ Public Class frmCottages
         'Verify that there is not current unsaved data before _
         'continuing
         If Me.blnDirtyData Then
-            Dim intResponse As DialogResult = MessageBox.Show( _
+            Dim dlgResponse As DialogResult = MessageBox.Show( _
             "Do you wish to save your changes to the database " & _
             "table?", "Save Changes", MessageBoxButtons.YesNo, _
             MessageBoxIcon.Question)
-            If intResponse = DialogResult.Yes Then
+            If dlgResponse = DialogResult.Yes Then
                 'Invoke the DataAdapter to commit changes to the _
                 'database; if it refuses them, say why and stay open
                 Try
