@@ -1,7 +1,7 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' One test a job of the Cottages window (shared/JOBS.md), each through the real form.
+''' One test a job of the Cottages window, each through the real form.
 ''' </summary>
 Public Class JobTests
     <Fact>
